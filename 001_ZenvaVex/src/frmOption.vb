@@ -12,7 +12,7 @@ Public Class frmOption
     End Sub
 
     Private Sub txtRowMax_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtRowMax.LostFocus
-        txtRowMax.Text = Format(CInt(txtRowMax.Text), "#,##0")
+        If IsNumeric(txtRowMax.Text) = True Then txtRowMax.Text = Format(CInt(txtRowMax.Text), "#,##0")
     End Sub
 
     Private Sub txtRowMax_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtRowMax.Validating

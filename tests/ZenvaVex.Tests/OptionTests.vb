@@ -31,6 +31,14 @@ Public Class OptionTests
     End Sub
 
     <Fact>
+    Public Sub RowMax_NotANumber_LeftByMouse_GivesMessage()
+        m_frmOption.txtRowMax.Focus()
+        m_frmOption.txtRowMax.Text = "abc"
+
+        Assert.Equal(1, MsgBoxCaptions(Sub() m_frmOption.txtPath.Focus()).Count)
+    End Sub
+
+    <Fact>
     Public Sub FontSize_From8To16()
         Assert.Equal({True, False, False, True, True}, {"7", "8", "16", "17", "abc"}.Select(Function(s) Rejected(m_frmOption.txtFontSize, s)))
     End Sub
