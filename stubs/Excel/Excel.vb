@@ -44,8 +44,8 @@ Public Class Workbook
         End Get
     End Property
 
+    ' expExcelD saves with SaveAs first and always closes with False: what is not saved is dropped.
     Public Sub Close(ByVal blnSaveChanges As Boolean)
-        If blnSaveChanges Then m_xlBook.Save()
         m_xlBook.Dispose()
     End Sub
 End Class

@@ -7,11 +7,17 @@ Public Class LogonTests
         CloseAll()
     End Sub
 
-    <Fact>
-    Public Sub Logon_StoresTrimmedName_OpensQueryScreen_ClosesItself()
+    ' The logon screen as 再ログオン shows it: the settings and the command line are left alone.
+    Private Function ShownReLogon() As frmLogon
         g_blnReLogon = True
         Dim logon As New frmLogon
         logon.Show()
+        Return logon
+    End Function
+
+    <Fact>
+    Public Sub Logon_StoresTrimmedName_OpensQueryScreen_ClosesItself()
+        Dim logon = ShownReLogon()
         logon.txtDBN.Text = "  /tmp/zenvavex-logon.db  "
 
         logon.cmdLogon.PerformClick()
@@ -24,9 +30,7 @@ Public Class LogonTests
 
     <Fact>
     Public Sub Logon_EmptyName_GivesMessage_AndStays()
-        g_blnReLogon = True
-        Dim logon As New frmLogon
-        logon.Show()
+        Dim logon = ShownReLogon()
         logon.txtDBN.Text = "   "
 
         Assert.Equal({"ログインエラー"}, MsgBoxCaptions(Sub() logon.cmdLogon.PerformClick()))
@@ -36,9 +40,7 @@ Public Class LogonTests
 
     <Fact>
     Public Sub Cancel_ClosesLogonScreen()
-        g_blnReLogon = True
-        Dim logon As New frmLogon
-        logon.Show()
+        Dim logon = ShownReLogon()
 
         logon.cmdQuit.PerformClick()
 
