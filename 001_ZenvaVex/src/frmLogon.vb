@@ -23,12 +23,13 @@ Public Class frmLogon
     End Sub
 
     ''' <summary>
-    ''' The only test is that the trimmed name is not empty; on success it sets g_strDBN and
-    ''' g_strViewCON and stores the name.
+    ''' A start parameter, when given, is taken as the name. The only test is that the trimmed
+    ''' name is not empty; on success it sets g_strDBN and g_strViewCON and stores the name.
     ''' </summary>
     Private Function msub_chkConnectString(Optional ByVal strParCON As String = "") As Boolean
         Dim pedtRegistry As New edtRegistryD
 
+        If strParCON.Trim.Length > 0 Then txtDBN.Text = strParCON
         If txtDBN.Text.Trim.Length = 0 Then
             ' データベース名が入力されていない
             Dim strErr = "データベース名が入力されていません" & ControlChars.CrLf & _

@@ -47,7 +47,8 @@ Public Class LogonTests
         Assert.True(logon.IsDisposed)
     End Sub
 
-    ' The test host is started with arguments, so a first start here also takes the command-line path.
+    ' The test host is started with arguments, so a first start here also takes the command-line path,
+    ' with those arguments as the database name in place of the stored one.
     <Fact>
     Public Sub Start_LoadsDefaultsOrStoredOptions_CommandLineOpensQueryScreen()
         m_edtRegistry.gfnc_blnSetRegistry("putL2E", "strDBN", "/tmp/zenvavex-start.db", False)
@@ -59,7 +60,7 @@ Public Class LogonTests
         logon.Show()
 
         Assert.Equal((65535, 9, frmLogon.GetAppPath()), (g_intRowMax, g_intFontSize, g_strPath))
-        Assert.Equal("/tmp/zenvavex-start.db", g_strViewCON)
+        Assert.Equal(Command().Trim, g_strViewCON)
         Assert.Single(OpenForms(Of frmSql)())
         Assert.True(logon.IsDisposed)
 
