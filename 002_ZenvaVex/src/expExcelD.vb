@@ -46,7 +46,6 @@ Public Class expExcelD
         Dim strErrMsg As String = ""
 
         ' On a missing file no Excel instance is created and every field stays Nothing.
-        ' gsub_setClose is not called because m_objExcelBook.Close would throw on Nothing.
         If System.IO.File.Exists(strReadFileName) = False Then
             'エラーメッセージ
             strErrMsg = "指定されたファイル：" & _
@@ -61,8 +60,13 @@ Public Class expExcelD
         End If
 
         m_objExcel = New Excel.ApplicationClass()
-        ' Failures while opening are outside the Try and reach the caller.
-        m_objExcelBook = m_objExcel.Workbooks.Open(strReadFileName)
+        ' Failures while opening reach the caller, after the started Excel is closed.
+        Try
+            m_objExcelBook = m_objExcel.Workbooks.Open(strReadFileName)
+        Catch
+            gsub_setClose()
+            Throw
+        End Try
 
         Try
             ' Excel sheet indexes start at 1.
@@ -104,7 +108,12 @@ Public Class expExcelD
 
         m_objExcel = New Excel.ApplicationClass()
 
-        m_objExcelBook = m_objExcel.Workbooks.Open(strReadFileName)
+        Try
+            m_objExcelBook = m_objExcel.Workbooks.Open(strReadFileName)
+        Catch
+            gsub_setClose()
+            Throw
+        End Try
 
         Try
             m_objExcelSheet = m_objExcelBook.Worksheets(strSheetName)
@@ -225,8 +234,8 @@ Public Class expExcelD
                 Next intCol
 
                 ' intRow is the 0-based array index. With intRowTop 1 and m_intRowMax 65535, the
-                ' loop warns and stops once index 65533 has been filled. intRowCnt is left
-                ' unchanged.
+                ' loop warns and stops once index 65533 has been filled. intRowCnt becomes the
+                ' number of rows filled, so the range below ends at the last of them.
                 If intRow >= m_intRowMax - 1 - intRowTop Then
 
                     strMsg = "出力データ行数が Excel が扱える行数の上限を上回りましたので" & vbCrLf & _
@@ -234,6 +243,7 @@ Public Class expExcelD
 
                     MsgBox(strMsg, MsgBoxStyle.Exclamation, mcst_strProgramName)
 
+                    intRowCnt = intRow + 1
                     Exit For
 
                 End If
@@ -333,17 +343,18 @@ Public Class expExcelD
         'オブジェクトの解放
         msub_setReleaseComObject(m_objExcelSheet)
         ' False discards unsaved changes, so gfnc_blnSave must be called first. The sheet is
-        ' released before its workbook, and the workbook is released before Quit.
-        m_objExcelBook.Close(False)
+        ' released before its workbook, and the workbook is released before Quit. What was
+        ' never opened, or is already released, is passed over.
+        If m_objExcelBook IsNot Nothing Then m_objExcelBook.Close(False)
         msub_setReleaseComObject(m_objExcelBook)
 
-        m_objExcel.Quit()
+        If m_objExcel IsNot Nothing Then m_objExcel.Quit()
         msub_setReleaseComObject(m_objExcel)
 
     End Sub
 
     'オブジェクトの解放
-    Private Sub msub_setReleaseComObject(ByVal target As Object)
+    Private Sub msub_setReleaseComObject(ByRef target As Object)
 
         Try
             If target IsNot Nothing Then

@@ -51,16 +51,38 @@ Public Class ExcelTests
     End Sub
 
     <Fact>
-    Public Sub MissingFileOrSheet_GivesMessage()
+    Public Sub MissingFileOrSheet_GivesMessage_CloseStillWorks()
         Dim strMissing = IO.Path.Combine(m_strDir, "missing.xlsx")
 
         Assert.Equal({"Excel出力", "Excel出力", "Excel出力", "Excel出力"}, MsgBoxCaptions(
             Sub()
-                Dim pexpExcel As New expExcelD(strMissing, 1)
-                pexpExcel = New expExcelD(strMissing, "一覧")
-                pexpExcel = New expExcelD(m_strBook, 3)
-                pexpExcel = New expExcelD(m_strBook, "なし")
+                For Each pexpExcel In {New expExcelD(strMissing, 1), New expExcelD(strMissing, "一覧"),
+                                       New expExcelD(m_strBook, 3), New expExcelD(m_strBook, "なし")}
+                    pexpExcel.gsub_setClose()
+                Next
             End Sub))
+    End Sub
+
+    ' Rows past the cut-off are dropped with a warning; the rows kept are still written and saved.
+    <Fact>
+    Public Sub DataTable_PastRowCutOff_WritesTheRowsKept()
+        Dim table As New DataTable
+        table.Columns.Add("v")
+        For intRow = 1 To 10 : table.Rows.Add(intRow) : Next
+        Dim strOut = IO.Path.Combine(m_strDir, "cut.xlsx")
+        Dim blnSaved As Boolean
+
+        Assert.Equal({"Excel出力"}, MsgBoxCaptions(
+            Sub()
+                Dim pexpExcel As New expExcelD
+                pexpExcel.gsub_setDataTable(1048570, 1, table, False)
+                blnSaved = pexpExcel.gfnc_blnSave(strOut)
+                pexpExcel.gsub_setClose()
+            End Sub))
+        Assert.True(blnSaved)
+        Using book As New XLWorkbook(strOut)
+            Assert.Equal("1", book.Worksheet(1).Cell(1048570, 1).GetString())
+        End Using
     End Sub
 
 End Class
