@@ -7,10 +7,10 @@ Public Class frmLogon
     ''' <summary>
     ''' On success the trimmed path is stored under strDBN and filled in again at the next start.
     ''' </summary>
-    Private Sub cmdLogin_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdLogon.Click
+    Private Sub cmdLogon_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdLogon.Click
         Dim pedtRegistry As New edtRegistryD
 
-        If msub_chkConnectString() = True Then
+        If mfnc_blnChkConnectString() = True Then
             ' ログオン成功の場合、パスを記憶する
             pedtRegistry.gfnc_blnSetRegistry("putL2E", "strDBN", txtDBN.Text.Trim, False)
             frmSql.Show()
@@ -26,7 +26,7 @@ Public Class frmLogon
     ''' A start parameter, when given, is taken as the name. The only test is that the trimmed
     ''' name is not empty; on success it sets g_strDBN and g_strViewCON and stores the name.
     ''' </summary>
-    Private Function msub_chkConnectString(Optional ByVal strParCON As String = "") As Boolean
+    Private Function mfnc_blnChkConnectString(Optional ByVal strParCON As String = "") As Boolean
         Dim pedtRegistry As New edtRegistryD
 
         If strParCON.Trim.Length > 0 Then txtDBN.Text = strParCON
@@ -89,7 +89,7 @@ Public Class frmLogon
             ' A non-empty command line opens the query screen at once when the check passes,
             ' without pressing OK.
             If g_strCON.Trim.Length > 0 Then       ' ショートカットからの起動で、パスが設定されているなら
-                If msub_chkConnectString(g_strCON) = True Then     ' 接続
+                If mfnc_blnChkConnectString(g_strCON) = True Then     ' 接続
                     Me.Hide()    ' フォーム非表示
                     frmSql.Show()
                     Me.Close()
