@@ -212,7 +212,7 @@ Public Class expExcelD
 
                 For intCol = 1 To intColCnt
                     '１行目にタイトル（列名）を表示
-                    m_objExcelSheet.Cells(intRow + intRowTop - 1, intCol + intColLeft - 1).value = objDataTable.Columns(intCol - 1).ColumnName.ToString.Trim()
+                    m_objExcelSheet.Cells(intRow + intRowTop - 1, intCol + intColLeft - 1).value = objDataTable.Columns(intCol - 1).ColumnName.Trim()
                     m_objExcelSheet.Cells(intRow + intRowTop - 1, intCol + intColLeft - 1).Font.Bold = True
                 Next intCol
                 intOffset = 1
@@ -267,13 +267,12 @@ Public Class expExcelD
         Catch er As Exception
 
             'エラーメッセージ
-            MsgBox(er.Message.ToString, MsgBoxStyle.Critical, mcst_strProgramName)
+            MsgBox(er.Message, MsgBoxStyle.Critical, mcst_strProgramName)
 
             '終了
             gsub_setClose()
             Exit Sub
 
-        Finally
         End Try
     End Sub
 

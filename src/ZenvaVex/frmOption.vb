@@ -94,7 +94,7 @@ Public Class frmOption
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         If FolderBrowserDialog1.ShowDialog() = DialogResult.OK Then
-            txtPath.Text = FolderBrowserDialog1.SelectedPath.ToString.Trim
+            txtPath.Text = FolderBrowserDialog1.SelectedPath.Trim
         End If
     End Sub
 End Class
